@@ -88,9 +88,13 @@ Public Class VariationGeneratorForm
         MeetNeighbours()
         UnleashContinentalWar()
 
+        Dim oldMap As Bitmap = map, oldBlockMap As Bitmap = blockMap
         blockMap = GenerateMap()
 
         map = BlurBitmap(blockMap, TrackBar1.Value)
+        ' The old maps are released once replaced; with no blur they are one bitmap.
+        If oldMap IsNot oldBlockMap Then oldMap?.Dispose()
+        oldBlockMap?.Dispose()
 
         PictureBox1.Invalidate()
 
@@ -330,6 +334,7 @@ Public Class VariationGeneratorForm
             gr_blurred.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
             gr_blurred.DrawImage(small_bmp, 0, 0, bmp.Width, bmp.Height)
         End Using
+        small_bmp.Dispose()
 
         Return blurred_bmp
 
@@ -439,7 +444,9 @@ Public Class VariationGeneratorForm
         Label3.Refresh()
         ' Blurs again from the unblurred block map, so moving the slider never stacks blur on
         ' blur.
+        Dim oldMap As Bitmap = map
         If map IsNot Nothing Then map = BlurBitmap(blockMap, TrackBar1.Value)
+        If oldMap IsNot blockMap Then oldMap?.Dispose()
 
         PictureBox1.Invalidate()
 
