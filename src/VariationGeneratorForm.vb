@@ -146,23 +146,23 @@ Public Class VariationGeneratorForm
     ''' </summary>
     Private Sub MeetNeighbours()
 
-        For Each cName In Continent
+        For Each country In Continent
 
-            With cName.HomeLand
+            With country.HomeLand
 
                 If .Y > 0 Then
 
                     Dim targetDomain = Domains(.X, .Y - 1)
 
-                    cName.Neighbours.Add(targetDomain.Owner)
-                    cName.HomeLand.DomainUp = targetDomain
+                    country.Neighbours.Add(targetDomain.Owner)
+                    country.HomeLand.DomainUp = targetDomain
 
 
                 Else
 
                     ' At the top edge DomainUp is still the homeland itself, so this only sets the
                     ' cell's owner to its own country.
-                    cName.HomeLand.DomainUp.Owner = cName
+                    country.HomeLand.DomainUp.Owner = country
 
                 End If
 
@@ -170,13 +170,13 @@ Public Class VariationGeneratorForm
 
                     Dim targetDomain = Domains(.X, .Y + 1)
 
-                    cName.Neighbours.Add(targetDomain.Owner)
-                    cName.HomeLand.DomainDown = targetDomain
+                    country.Neighbours.Add(targetDomain.Owner)
+                    country.HomeLand.DomainDown = targetDomain
 
 
                 Else
 
-                    cName.HomeLand.DomainDown.Owner = cName
+                    country.HomeLand.DomainDown.Owner = country
 
                 End If
 
@@ -184,13 +184,13 @@ Public Class VariationGeneratorForm
 
                     Dim targetDomain = Domains(.X - 1, .Y)
 
-                    cName.Neighbours.Add(targetDomain.Owner)
-                    cName.HomeLand.DomainLeft = targetDomain
+                    country.Neighbours.Add(targetDomain.Owner)
+                    country.HomeLand.DomainLeft = targetDomain
 
 
                 Else
 
-                    cName.HomeLand.DomainLeft.Owner = cName
+                    country.HomeLand.DomainLeft.Owner = country
 
                 End If
 
@@ -198,13 +198,13 @@ Public Class VariationGeneratorForm
 
                     Dim targetDomain = Domains(.X + 1, .Y)
 
-                    cName.Neighbours.Add(targetDomain.Owner)
-                    cName.HomeLand.DomainRight = targetDomain
+                    country.Neighbours.Add(targetDomain.Owner)
+                    country.HomeLand.DomainRight = targetDomain
 
 
                 Else
 
-                    cName.HomeLand.DomainRight.Owner = cName
+                    country.HomeLand.DomainRight.Owner = country
 
                 End If
 
