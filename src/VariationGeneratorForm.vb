@@ -340,13 +340,13 @@ Public Class VariationGeneratorForm
 
     End Function
 
-    Private Sub Picturebox1_Paint(sender As Object, e As PaintEventArgs) Handles PictureBox1.Paint
+    Private Sub PictureBox1_Paint(sender As Object, e As PaintEventArgs) Handles PictureBox1.Paint
 
         If map IsNot Nothing Then e.Graphics.DrawImage(map, New Rectangle(Point.Empty, PictureBox1.ClientSize))
 
     End Sub
 
-    Private Sub Form1_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub VariationGeneratorForm_Resize(sender As Object, e As EventArgs) Handles Me.Resize
 
         ' Keeps the picture box square to match the square grid.
         PictureBox1.Width = PictureBox1.Height
